@@ -17,6 +17,11 @@ Public Class frmplst
         AddHandler lbl.MouseDown, AddressOf Label1_MouseDown
     End Sub
 
+    Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' The offset from the cursor to the form's top-left corner, which the drag keeps.
+        plstmpos = New Point(Me.Left - MousePosition.X, Me.Top - MousePosition.Y)
+    End Sub
+
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl.MouseMove
         'Move the form along with the mouse
 

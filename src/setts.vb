@@ -352,6 +352,11 @@ Public Class setts
         End If
     End Sub
 
+    Private Sub setts_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' The offset from the cursor to the form's top-left corner, which the drag keeps.
+        mpos = New Point(Me.Left - MousePosition.X, Me.Top - MousePosition.Y)
+    End Sub
+
     ''' <summary>
     ''' The form has no border, so a left-button drag on its surface moves it. The window goes to
     ''' the cursor's screen position shifted by mpos.
