@@ -80,16 +80,17 @@ Public Class fmain
         Next
 
         ArrangeMain()
+        ' The device is opened before sdfasgNew, which plays a song named on the command line.
+        BassNet.Registration("player@example.com", "YOUR-REGISTRATION-KEY")
+          Bass.BASS_Init(-1, 44100, BASSInit.BASS_DEVICE_DEFAULT, IntPtr.Zero, Nothing)
         sdfasgNew()
         backHeight = Me.Height - (m.Height + trkVol.Height) - 38 - 26
         NotifyIcon1.Icon = Me.Icon
         tmrVisualEffects.Enabled = True
-        BassNet.Registration("player@example.com", "YOUR-REGISTRATION-KEY")
         Me.TopLevel = True
         Me.TopMost = True
 
       
-          Bass.BASS_Init(-1, 44100, BASSInit.BASS_DEVICE_DEFAULT, IntPtr.Zero, Nothing)
         SetRndColors()
         ' The slider's 0 to 100 maps to a BASS volume of 0.0 to 1.0, so 50 gives 0.5.
         Bass.BASS_SetVolume(trkVol.Value / 100)
@@ -98,8 +99,9 @@ Public Class fmain
 
     End Sub
     ''' <summary>
-    ''' path is only used when the playing flag is set. The paused and stopped branches ignore it.
-    ''' playing starts as True, so the first call opens the file.
+    ''' path is ignored only when paused: that branch resumes the paused stream. After Stop, as
+    ''' while playing, the file at path is opened and played. playing starts as True, so the first
+    ''' call opens the file.
     ''' </summary>
     Public Sub play(ByVal path As String)
 
@@ -112,7 +114,8 @@ Public Class fmain
             Bass.BASS_ChannelStop(stream)
             stopped = False
             playing = True
-        ElseIf playing = True Then
+        End If
+        If playing = True Then
             Bass.BASS_ChannelStop(stream)
             Dim path2 As String = path
             If path2 <> "" Then
@@ -184,7 +187,7 @@ Public Class fmain
             playing = True
             Exit Sub
         ElseIf stopped = True Then
-            Bass.BASS_ChannelStop(stream)
+            Bass.BASS_ChannelPlay(stream, True)
             stopped = False
             playing = True
             Exit Sub
@@ -461,7 +464,6 @@ Public Class fmain
             play(plalst(CurrPlaylist).songs(plalst(CurrPlaylist).CurrSong))
             Dim indx As Integer = InStrRev(plalst(CurrPlaylist).songs(plalst(CurrPlaylist).CurrSong), "\")
             plalst(CurrPlaylist).l.SelectedIndex = plalst(CurrPlaylist).CurrSong
-            plalst(CurrPlaylist).n += 1
         End If
 
     End Sub
@@ -509,11 +511,11 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' This returns the text after the last backslash. "C:\m\a.mp3" gives "a.mp3", and a string
-    ''' with no backslash is returned whole.
+    ''' This returns the text after the last directory separator (the backslash on Windows).
+    ''' "C:\m\a.mp3" gives "a.mp3", and a string with no separator is returned whole.
     ''' </summary>
     Public Function getfilename(ByVal s As String)
-        Dim i As Integer = InStrRev(s, "\")
+        Dim i As Integer = InStrRev(s, IO.Path.DirectorySeparatorChar)
         Return Mid(s, i + 1, s.Length - i + 1)
     End Function
 

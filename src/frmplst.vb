@@ -8,7 +8,7 @@ Public Class frmplst
     Dim plstmpos As Point
     Public identity As Integer
     Public CurrSong As Integer
-    Dim wan As Boolean
+    Dim wan As Boolean = True
     Public songs(0) As String
     Public n As Integer
 
@@ -56,7 +56,15 @@ Public Class frmplst
     Private Sub RemoveItemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveItemToolStripMenuItem.Click
         ' Read before the removal, which changes SelectedIndex.
         Dim t As Integer = l.SelectedIndex
-        l.Items.Remove(l.SelectedItem)
+        If t >= 0 Then
+            ' songs and n follow the list: the later paths move up one place.
+            l.Items.RemoveAt(t)
+            For k As Integer = t To n - 2
+                songs(k) = songs(k + 1)
+            Next
+            n -= 1
+            ReDim Preserve songs(n - 1)
+        End If
         ' Past index 1 the previous entry is selected; at 0 or 1 the entry that moved into the
         ' removed slot, if any.
         If t > 1 Then
@@ -73,10 +81,10 @@ Public Class frmplst
             Dim c2 As Integer
             s1 = sa.FileName
             Dim s2 As String
-            ' Cuts the path at its last backslash: "C:\a\b.TAPlist" (14 chars) has it at 10 from
-            ' the end, leaving "C:\a".
+            ' Cuts the path at its last directory separator (the backslash on Windows):
+            ' "C:\a\b.TAPlist" (14 chars) has it at 10 from the end, leaving "C:\a".
             s2 = StrReverse(s1)
-            c2 = InStr(s2, "\", CompareMethod.Text)
+            c2 = InStr(s2, IO.Path.DirectorySeparatorChar, CompareMethod.Text)
             s2 = Mid(s1, 1, s2.Length - c2)
             My.Computer.FileSystem.CreateDirectory(s2)
             ' Written as a header line, then "*" and each path followed by "*", e.g.
@@ -122,7 +130,7 @@ Public Class frmplst
                     ' offers are skipped.
                     If Mid(r, 1, 3).ToLower = "3pm" Then
                         t1 = True
-                        For Each j As String In l.Items
+                        For Each j As String In songs
                             If j = s Then t1 = False
                         Next
                         If t1 = True Then

@@ -231,10 +231,10 @@ Public Class setts
             Dim instrn As Integer
             Dim bbbr As String
             strn1 = StrReverse(dr)
-            instrn = InStr(strn1, "\", CompareMethod.Text)
-            ' Reversing the path finds the last backslash. For "C:\t\a.TapTheme" (15 characters)
-            ' it is 11th in the reversed text, so the first 4 characters, "C:\t", are the folder.
-            ' With no backslash the whole name is used.
+            instrn = InStr(strn1, IO.Path.DirectorySeparatorChar, CompareMethod.Text)
+            ' Reversing the path finds the last directory separator (the backslash on Windows). For
+            ' "C:\t\a.TapTheme" (15 characters) it is 11th in the reversed text, so the first 4
+            ' characters, "C:\t", are the folder.
             bbbr = Mid(dr, 1, strn1.Length - instrn)
             My.Computer.FileSystem.CreateDirectory(bbbr)
             Dim bbr As String = ""
