@@ -69,6 +69,9 @@ Public Class fmain
     Private backHeight As Integer
     Public filePlayed As String
     Private Sub fmain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again whenever the window's handle is recreated, as a change of border
+        ' style does; the start runs once.
+        If plalst(0) IsNot Nothing Then Exit Sub
 
         NotifyIcon1.Icon = Me.Icon
         ' The five playlist windows must exist before sdfasgNew, because a playlist named on the

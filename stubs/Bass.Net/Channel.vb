@@ -77,7 +77,14 @@ Friend Class Channel
     ''' <summary>Decodes interleaved samples from frame on into buffer; returns how many were read.</summary>
     Public Function Read(ByVal fromFrame As Long, ByVal buffer() As Single) As Integer
         If mpeg IsNot Nothing Then
-            mpeg.Position = fromFrame * 4 * Channels
+            ' After a seek NLayer needs a few MPEG frames (1152 samples each) to refill its bit
+            ' reservoir, so decoding starts four frames early.
+            Dim early As Long = Math.Min(fromFrame, 4 * 1152)
+            mpeg.Position = (fromFrame - early) * 4 * Channels
+            If early > 0 Then
+                Dim preroll(CInt(early) * Channels - 1) As Single
+                mpeg.ReadSamples(preroll, 0, preroll.Length)
+            End If
             Return mpeg.ReadSamples(buffer, 0, buffer.Length)
         ElseIf vorbis IsNot Nothing Then
             vorbis.SamplePosition = fromFrame
