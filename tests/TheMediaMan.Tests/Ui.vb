@@ -10,6 +10,7 @@ Imports TheMediaMan
 ''' </summary>
 Friend Module Ui
     Private invoker As Control
+    Private answering As System.Windows.Forms.Timer
 
     ''' <summary>The program's default instances of its forms, as its own code reaches them.</summary>
     Public ReadOnly Property Forms() As Global.TheMediaMan.My.MyProject.MyForms
@@ -35,9 +36,10 @@ Friend Module Ui
         invoker.Invoke(action)
     End Sub
 
-    ''' <summary>Closes every window of the program, forgets its settings and starts the main window
-    ''' anew, as the program's start does.</summary>
-    Public Sub Fresh()
+    ''' <summary>Closes every window of the program and starts the main window anew, as the program's
+    ''' start does; its settings are forgotten first unless they are kept.</summary>
+    Public Sub Fresh(Optional ByVal keepSettings As Boolean = False)
+        If answering IsNot Nothing Then answering.Dispose()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Assembly Is GetType(fmain).Assembly Then f.Dispose()
         Next
@@ -45,7 +47,7 @@ Friend Module Ui
             If f IsNot Nothing Then f.Dispose()
         Next
         Forms.fmain.Dispose()
-        My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\TheAwsmPlayer", False)
+        If Not keepSettings Then My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\TheAwsmPlayer", False)
         Forms.fmain.Show()
         Wait(50)
     End Sub
@@ -87,6 +89,7 @@ Friend Module Ui
     Public Sub Answer(ByVal ParamArray answers() As String)
         Dim queue As New Queue(Of String)(answers)
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        answering = timer
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
                                        If f.Modal AndAlso f.GetType().Assembly Is GetType(Form).Assembly Then
