@@ -3,7 +3,7 @@ Imports TheMediaMan
 Public Class PlaylistTests
 
     ''' <summary>A playlist file as Save Playlist writes it, holding the given songs.</summary>
-    Private Shared Function PlaylistOf(ByVal ParamArray names() As String) As String
+    Friend Shared Function PlaylistOf(ByVal ParamArray names() As String) As String
         Dim path As String = Ui.NewPath("list.TAPlist")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         IO.File.WriteAllText(path, "TheAwsmPlayer" & vbNewLine & "*" & String.Join("*", names.Select(AddressOf Ui.Song)) & "*")
