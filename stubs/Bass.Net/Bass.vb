@@ -26,7 +26,6 @@ End Class
 
 Public NotInheritable Class Bass
     Private Shared deviceOpen As Boolean
-    Private Shared volume As Single = 1
     Private Shared ReadOnly streams As New Dictionary(Of Integer, Channel)
     Private Shared lastHandle As Integer
 
@@ -48,11 +47,10 @@ Public NotInheritable Class Bass
         Return wasOpen
     End Function
 
-    ''' <summary>The output volume, 0 to 1.</summary>
+    ''' <summary>The output volume, 0 to 1; the clock that stands in for the device has no sound to
+    ''' scale.</summary>
     Public Shared Function BASS_SetVolume(ByVal value As Single) As Boolean
-        If value < 0 OrElse value > 1 Then Return False
-        volume = value
-        Return True
+        Return value >= 0 AndAlso value <= 1
     End Function
 
     ''' <summary>A new non-zero handle, or 0 when the device is closed, the file is missing or no

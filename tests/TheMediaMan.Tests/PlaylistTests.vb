@@ -70,6 +70,8 @@ Public Class PlaylistTests
                    p.l.SelectedIndex = 0
                    p.RemoveItemToolStripMenuItem.PerformClick()
                    Assert.Equal({"b.mp3"}, p.l.Items.Cast(Of String)())
+                   Assert.Equal({Ui.Song("b.mp3")}, p.songs)
+                   Assert.Equal(1, p.n)
                    DoubleClick(p, 0)
                    Assert.Equal("b.mp3", Forms.fmain.filePlayed)
                    Dim saved As String = Ui.NewPath("left.TAPlist")
