@@ -19,7 +19,8 @@ Friend Class Channel
     Private clock As Stopwatch
 
     Public Sub New(ByVal file As String)
-        Select Case IO.Path.GetExtension(file).ToLowerInvariant()
+        Dim extension As String = IO.Path.GetExtension(file).ToLowerInvariant()
+        Select Case extension
             Case ".mp3", ".mp2", ".mp1"
                 mpeg = New MpegFile(file)
                 Channels = mpeg.Channels
@@ -31,7 +32,7 @@ Friend Class Channel
                 Rate = vorbis.SampleRate
                 Frames = vorbis.TotalSamples
             Case ".wav", ".aiff", ".aif"
-                If IO.Path.GetExtension(file).ToLowerInvariant() = ".wav" Then
+                If extension = ".wav" Then
                     wave = New WaveFileReader(file)
                 Else
                     wave = New AiffFileReader(file)
