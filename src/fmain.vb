@@ -123,6 +123,8 @@ Public Class fmain
             Dim path2 As String = path
             If path2 <> "" Then
                 paused = False
+                ' The previous stream is freed, with its file, before the next one is opened.
+                Bass.BASS_StreamFree(stream)
                 stream = Bass.BASS_StreamCreateFile(path2, 0, 0, BASSFlag.BASS_DEFAULT)
                 filePlayed = getfilename(path2)
                 ' A zero handle means the file could not be opened. The timers are left as they
@@ -195,7 +197,7 @@ Public Class fmain
             playing = True
             Exit Sub
         End If
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         Dim path As String = OpenFileDialog1.FileName
         If path <> "" Then
             play(path)
@@ -357,9 +359,10 @@ Public Class fmain
     End Sub
     ''' <summary>
     ''' Playback is paused while the window is restyled and then resumed. A stream that was already
-    ''' paused before this call also resumes, because the same flag is checked afterwards.
+    ''' paused or stopped before this call stays so.
     ''' </summary>
     Public Sub SetFormToTransparent()
+        Dim wasPlaying As Boolean = playing
         If playing = True Then
             Bass.BASS_ChannelPause(stream)
             paused = True
@@ -382,7 +385,7 @@ Public Class fmain
         ' beneath it.
         SetWindowLong(Me.Handle, GWL.ExStyle, _InitialStyle Or WS_EX_LAYERED Or &H20)
 
-        If paused = True Then
+        If wasPlaying = True Then
             Bass.BASS_ChannelPlay(stream, False)
             paused = False
             playing = True
@@ -396,6 +399,7 @@ Public Class fmain
 
     End Sub
     Public Sub SetFormToOpaque()
+        Dim wasPlaying As Boolean = playing
         If playing = True Then
             Bass.BASS_ChannelPause(stream)
             paused = True
@@ -408,7 +412,7 @@ Public Class fmain
         SetWindowLong(Me.Handle, GWL.ExStyle, _InitialStyle Or &H80000)
         SetLayeredWindowAttributes(Me.Handle, 0, 255, LWA.Alpha)
         ArrangeMain()
-        If paused = True Then
+        If wasPlaying = True Then
             Bass.BASS_ChannelPlay(stream, False)
             paused = False
             playing = True
@@ -496,7 +500,7 @@ Public Class fmain
         Next
         plalst(i).Show()
 
-        For k As Integer = 0 To aa.Length - 2
+        For k As Integer = 0 To q - 2
             oi = Mid(a, aa(k) + 1, aa(k + 1) - aa(k) - 1)
             If Mid(StrReverse(oi), 1, 3).ToLower = "3pm" Then
 

@@ -75,8 +75,7 @@ Public Class frmplst
     End Sub
 
     Private Sub SavePlaylistToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SavePlaylistToolStripMenuItem.Click
-        sa.ShowDialog()
-        If sa.FileName <> "" Then
+        If sa.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim s1 As String
             Dim c2 As Integer
             s1 = sa.FileName
@@ -121,8 +120,7 @@ Public Class frmplst
         Dim t1 As Boolean = True
         While wan
             wan = False
-            o.ShowDialog()
-            If o.FileName <> "" Then
+            If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 For Each s In o.FileNames
                     Dim r As String
                     r = StrReverse(s)
@@ -153,8 +151,7 @@ Public Class frmplst
         o.Title = "Add Playlist"
         o.Filter = "TheAwsmPlayer Playlist File(*.TAPlist)|*.TAPlist"
         o.Multiselect = False
-        o.ShowDialog()
-        If o.FileName <> "" Then
+        If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
             fmain.ad(o.FileName, identity)
         End If
     End Sub

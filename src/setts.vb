@@ -44,14 +44,14 @@ Public Class setts
                 themebox.Checked = True
                 TabControl1.Enabled = True
             Else
-                ' With themes off, load stores GreenYellow for the main window and LemonChiffon
-                ' for the bars, then reads them back below.
-                tmr.Value = Color.GreenYellow.R
-                tmg.Value = Color.GreenYellow.G
-                tmb.Value = Color.GreenYellow.B
-                tbr.Value = Color.LemonChiffon.R
-                tbg.Value = Color.LemonChiffon.G
-                tbb.Value = Color.LemonChiffon.B
+                ' With themes off, load stores LemonChiffon for the main window and GreenYellow
+                ' for the bars, as unchecking Use Themes does, then reads them back below.
+                tmr.Value = Color.LemonChiffon.R
+                tmg.Value = Color.LemonChiffon.G
+                tmb.Value = Color.LemonChiffon.B
+                tbr.Value = Color.GreenYellow.R
+                tbg.Value = Color.GreenYellow.G
+                tbb.Value = Color.GreenYellow.B
                 ' Str puts a leading space before non-negative numbers, so values are stored as "
                 ' 173". The Integer conversion on read accepts that.
                 My.Computer.Registry.CurrentUser.CreateSubKey("Software\TheAwsmPlayer\Settings").SetValue("tmr", Str(tmr.Value))
@@ -222,8 +222,7 @@ Public Class setts
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         sav.Filter = "TheAwsmPlayer Theme File|*.TapTheme"
-        sav.ShowDialog()
-        If sav.FileName = "" Then
+        If sav.ShowDialog() <> Windows.Forms.DialogResult.OK Then
 
         Else
             Dim dr As String = sav.FileName
@@ -306,8 +305,7 @@ Public Class setts
         Dim bgg As String = ""
         Dim bgl As String = ""
         frmplst.o.Filter = "TheAwsmPlayer Theme File|*.TapTheme"
-        frmplst.o.ShowDialog()
-        If frmplst.o.FileName = "" Then
+        If frmplst.o.ShowDialog() <> Windows.Forms.DialogResult.OK Then
 
         Else
             Dim dr As String = My.Computer.FileSystem.ReadAllText(frmplst.o.FileName)

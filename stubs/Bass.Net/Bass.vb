@@ -73,6 +73,14 @@ Public NotInheritable Class Bass
         Return c
     End Function
 
+    ''' <summary>Closes a stream and its file; False for an unknown handle.</summary>
+    Public Shared Function BASS_StreamFree(ByVal handle As Integer) As Boolean
+        Dim c As Channel = GetChannel(handle)
+        If c Is Nothing Then Return False
+        c.Dispose()
+        Return streams.Remove(handle)
+    End Function
+
     Public Shared Function BASS_ChannelPlay(ByVal handle As Integer, ByVal restart As Boolean) As Boolean
         Dim c As Channel = GetChannel(handle)
         If c Is Nothing Then Return False

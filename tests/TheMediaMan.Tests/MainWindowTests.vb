@@ -45,6 +45,13 @@ Public Class MainWindowTests
                        If spectrum.GetPixel(x, spectrum.Height - 1).ToArgb() <> Color.White.ToArgb() Then bars += 1
                    Next
                    Assert.InRange(bars, 1, spectrum.Width \ 2)
+
+                   ' Cancelling ">" while the song plays leaves it playing on.
+                   Dim reached As Integer = Forms.fmain.trkPos.Value
+                   Ui.Answer("")
+                   Forms.fmain.PlayToolStripMenuItem.PerformClick()
+                   Ui.Wait(150)
+                   Assert.True(Forms.fmain.trkPos.Value >= reached)
                End Sub)
     End Sub
 

@@ -29,6 +29,12 @@ Public Class PlaylistTests
                    Assert.Equal({"a.mp3", "b.mp3"}, p.l.Items.Cast(Of String)())
                    Assert.Equal({Ui.Song("a.mp3"), Ui.Song("b.mp3")}, p.songs)
                    Assert.Equal(2, p.n)
+                   ' Cancel adds nothing, not even the files that the dialog offered last time.
+                   p.l.SelectedIndex = 0
+                   p.RemoveItemToolStripMenuItem.PerformClick()
+                   Ui.Answer("", "No")
+                   p.SongToolStripMenuItem.PerformClick()
+                   Assert.Equal({"b.mp3"}, p.l.Items.Cast(Of String)())
                End Sub)
     End Sub
 
@@ -48,6 +54,15 @@ Public Class PlaylistTests
                    Assert.True(p.Visible)
                    Assert.Equal({"a.mp3", "b.mp3"}, p.l.Items.Cast(Of String)())
                    Assert.Equal({Ui.Song("a.mp3"), Ui.Song("b.mp3")}, p.songs)
+
+                   ' Cancel loads no playlist and saves none.
+                   Ui.Answer("")
+                   p.PlaylistToolStripMenuItem.PerformClick()
+                   Assert.Equal(2, p.l.Items.Count)
+                   IO.File.Delete(saved)
+                   Ui.Answer("")
+                   Forms.fmain.plalst(0).SavePlaylistToolStripMenuItem.PerformClick()
+                   Assert.False(IO.File.Exists(saved))
                End Sub)
     End Sub
 

@@ -52,9 +52,9 @@ Public Class SettingsTests
 
                    s.Button2.PerformClick()
                    Assert.True(s.IsDisposed)
-                   ' Loading with themes off stored GreenYellow for the window and LemonChiffon for the bars.
-                   Assert.Equal(Color.GreenYellow.ToArgb(), Forms.fmain.BackColor.ToArgb())
-                   Assert.Equal(Color.LemonChiffon.ToArgb(), Forms.fmain.la.BackColor.ToArgb())
+                   ' Loading with themes off stored LemonChiffon for the window and GreenYellow for the bars.
+                   Assert.Equal(Color.LemonChiffon.ToArgb(), Forms.fmain.BackColor.ToArgb())
+                   Assert.Equal(Color.GreenYellow.ToArgb(), Forms.fmain.la.BackColor.ToArgb())
                End Sub)
     End Sub
 
@@ -89,6 +89,9 @@ Public Class SettingsTests
                    Assert.Equal("TheAwsmPlayer Theme File112,238,122,253,245,015", IO.File.ReadAllText(theme))
 
                    SetSliders(s, 1, 1, 1, 1, 1, 1)
+                   Ui.Answer("")
+                   s.Button3.PerformClick()
+                   Assert.Equal("TheAwsmPlayer Theme File112,238,122,253,245,015", IO.File.ReadAllText(theme))
                    Ui.Answer(theme)
                    s.Button4.PerformClick()
                    Assert.Equal("Theme applied", Forms.fmain.NotifyIcon1.BalloonTipText)
