@@ -45,7 +45,7 @@ Public Class fmain
     Private down As Boolean
     Private paused As Boolean
     Private stopped As Boolean
-    Private s As Visuals
+    Private vis As Visuals
     Private a As New BASS_SAMPLE
     Dim roseyred As Color = ColorTranslator.FromOle(RGB(208, 38, 169))
     Public Sub stopplaying()
@@ -74,8 +74,8 @@ Public Class fmain
         If plalst(0) IsNot Nothing Then Exit Sub
 
         NotifyIcon1.Icon = Me.Icon
-        ' The five playlist windows must exist before sdfasgNew, because a playlist named on the
-        ' command line is loaded into plalst(0).
+        ' The five playlist windows must exist before ApplySettingsAndCommandLine, because a
+        ' playlist named on the command line is loaded into plalst(0).
         For i As Integer = 0 To 4
             plalst(i) = New frmplst
             plalst(i).identity = i
@@ -83,10 +83,11 @@ Public Class fmain
         Next
 
         ArrangeMain()
-        ' The device is opened before sdfasgNew, which plays a song named on the command line.
+        ' The device is opened before ApplySettingsAndCommandLine, which plays a song named on the
+        ' command line.
         BassNet.Registration("player@example.com", "YOUR-REGISTRATION-KEY")
           Bass.BASS_Init(-1, 44100, BASSInit.BASS_DEVICE_DEFAULT, IntPtr.Zero, Nothing)
-        sdfasgNew()
+        ApplySettingsAndCommandLine()
         backHeight = Me.Height - (m.Height + trkVol.Height) - 38 - 26
         NotifyIcon1.Icon = Me.Icon
         tmrVisualEffects.Enabled = True
@@ -134,7 +135,7 @@ Public Class fmain
                     playing = True
                     col = GetRndColor()
                     la.Text = Bass.BASS_ChannelGetMusicName(stream)
-                    s = New Visuals()
+                    vis = New Visuals()
        
                 Thread.Sleep(10)
                     tmrVis.Enabled = True
@@ -153,13 +154,13 @@ Public Class fmain
         End If
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrVis.Tick
+    Private Sub tmrVis_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrVis.Tick
        
         Try
 
-            ' s is Nothing until a file has played. The visualisation menu can start this timer
+            ' vis is Nothing until a file has played. The visualisation menu can start this timer
             ' before then, and the empty Catch absorbs the failure.
-            PictureBox1.Image = s.CreateSpectrumLine(stream, PictureBox1.Width, PictureBox1.Height, col, Color.Yellow, Color.White, 20, 3, False, False, True)
+            PictureBox1.Image = vis.CreateSpectrumLine(stream, PictureBox1.Width, PictureBox1.Height, col, Color.Yellow, Color.White, 20, 3, False, False, True)
         Catch
 
         End Try
@@ -216,17 +217,17 @@ Public Class fmain
         col = GetRndColor()
     End Sub
 
-    Dim i As Integer
+    Dim fadePercent As Integer
     Private Sub tmrVisualEffects_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrVisualEffects.Tick
 
         ' The designer sets Opacity to 0. Each 24 ms tick adds 10 percent: 0, 0.1 and so on up to
         ' 0.8, then 0.95 at the ninth tick, about 216 ms in all.
-        Me.Opacity = i / 100
-        i += 10
-        If i >= 90 Then
+        Me.Opacity = fadePercent / 100
+        fadePercent += 10
+        If fadePercent >= 90 Then
             Me.Opacity = 0.95
             tmrVisualEffects.Stop()
-            i = 0
+            fadePercent = 0
             tmrVisualEffects.Enabled = False
         End If
 
@@ -264,7 +265,7 @@ Public Class fmain
             Opacity = 0.9
         End If
     End Sub
-    Public Sub sdfasgNew()
+    Public Sub ApplySettingsAndCommandLine()
         ' The style is read once, before either overlay switch runs, so both switches start from
         ' the unchanged style.
         _InitialStyle = GetWindowLong(Me.Handle, GWL.ExStyle)
@@ -273,10 +274,10 @@ Public Class fmain
             ' A missing key makes OpenSubKey return Nothing, and the Catch creates the key with
             ' 50. A stored 0 is treated as unset. A value outside 0 to 100 makes trkVol.Value
             ' throw, which also resets it to 50.
-            Dim s As Integer = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("defvol")
-            trkVol.Value = s
+            Dim defvol As Integer = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("defvol")
+            trkVol.Value = defvol
             trkVol.Refresh()
-            If s = 0 Then
+            If defvol = 0 Then
                 My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings", True).SetValue("defvol", "50")
                 trkVol.Value = 50
                 trkVol.Refresh()
