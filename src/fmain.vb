@@ -341,7 +341,7 @@ Public Class fmain
                 ' without case. A playlist always goes into slot 0.
                 If Mid(StrReverse(st), 1, 7).ToLower = "tsilpat" Then
 
-                    ad(st, 0)
+                    addPlaylist(st, 0)
 
                 ElseIf Mid(StrReverse(st), 1, 3).ToLower = "3pm" Then
 
@@ -480,35 +480,35 @@ Public Class fmain
     ''' characters. Text after the last '*' is never used. Only entries with the expected ending are
     ''' added. n is both the count and the next free index. Any error jumps to L0.
     ''' </summary>
-    Public Sub ad(ByVal r As String, Optional ByVal i As Integer = 0)
-        Dim aa() As Integer
+    Public Sub addPlaylist(ByVal path As String, Optional ByVal i As Integer = 0)
+        Dim stars() As Integer
         On Error GoTo L0
-        Dim q As Integer = 0
-        ReDim Preserve aa(0)
-        Dim a As String = My.Computer.FileSystem.ReadAllText(r)
+        Dim starCount As Integer = 0
+        ReDim Preserve stars(0)
+        Dim content As String = My.Computer.FileSystem.ReadAllText(path)
         'now finding '*'
-        Dim oi As String
+        Dim entry As String
         ' Mid is 1-based. Scanning starts at 14, so a '*' in the first 13 characters never counts
         ' as a separator.
-        For k As Integer = 14 To a.Length
-            If Mid(a, k, 1) = "*" Then
-                aa(q) = k
-                q += 1
-                If k < a.Length Then
-                    ReDim Preserve aa(q)
+        For k As Integer = 14 To content.Length
+            If Mid(content, k, 1) = "*" Then
+                stars(starCount) = k
+                starCount += 1
+                If k < content.Length Then
+                    ReDim Preserve stars(starCount)
                 End If
             End If
         Next
         plalst(i).Show()
 
-        For k As Integer = 0 To q - 2
-            oi = Mid(a, aa(k) + 1, aa(k + 1) - aa(k) - 1)
-            If Mid(StrReverse(oi), 1, 3).ToLower = "3pm" Then
+        For k As Integer = 0 To starCount - 2
+            entry = Mid(content, stars(k) + 1, stars(k + 1) - stars(k) - 1)
+            If Mid(StrReverse(entry), 1, 3).ToLower = "3pm" Then
 
                 ReDim Preserve plalst(i).songs(plalst(i).n)
-                plalst(i).songs(plalst(i).n) = oi
+                plalst(i).songs(plalst(i).n) = entry
                 plalst(i).n += 1
-                plalst(i).l.Items.Add(getfilename(oi))
+                plalst(i).l.Items.Add(getfilename(entry))
             End If
         Next
         plalst(i).l.Focus()

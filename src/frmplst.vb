@@ -152,7 +152,7 @@ Public Class frmplst
         o.Filter = "TheAwsmPlayer Playlist File(*.TAPlist)|*.TAPlist"
         o.Multiselect = False
         If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            fmain.ad(o.FileName, identity)
+            fmain.addPlaylist(o.FileName, identity)
         End If
     End Sub
 End Class
