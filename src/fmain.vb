@@ -121,13 +121,12 @@ Public Class fmain
         End If
         If playing = True Then
             Bass.BASS_ChannelStop(stream)
-            Dim path2 As String = path
-            If path2 <> "" Then
+            If path <> "" Then
                 paused = False
                 ' The previous stream is freed, with its file, before the next one is opened.
                 Bass.BASS_StreamFree(stream)
-                stream = Bass.BASS_StreamCreateFile(path2, 0, 0, BASSFlag.BASS_DEFAULT)
-                filePlayed = getfilename(path2)
+                stream = Bass.BASS_StreamCreateFile(path, 0, 0, BASSFlag.BASS_DEFAULT)
+                filePlayed = getfilename(path)
                 ' A zero handle means the file could not be opened. The timers are left as they
                 ' were.
                 If stream <> 0 Then
@@ -167,9 +166,8 @@ Public Class fmain
     End Sub
     Private Function GetRndColor() As Color
         Randomize(Now.Millisecond)
-        ' Rnd is in [0, 1), so temp ranges from 0 to 10.
-        Dim temp As Integer = Int((11 - 0) * Rnd() + 0)
-        Return RndColors(temp)
+        ' Rnd is in [0, 1), so the index ranges from 0 to 10.
+        Return RndColors(Int(11 * Rnd()))
 
     End Function
     Private Sub SetRndColors()
@@ -382,9 +380,9 @@ Public Class fmain
 
 
         ' The extended style is rebuilt from the style saved at load, adding the layered bit and
-        ' the transparent bit (&H20), so mouse clicks pass through the window to whatever is
+        ' the transparent bit, so mouse clicks pass through the window to whatever is
         ' beneath it.
-        SetWindowLong(Me.Handle, GWL.ExStyle, _InitialStyle Or WS_EX_LAYERED Or &H20)
+        SetWindowLong(Me.Handle, GWL.ExStyle, _InitialStyle Or WS_EX_LAYERED Or WS_EX.Transparent)
 
         If wasPlaying = True Then
             Bass.BASS_ChannelPlay(stream, False)
@@ -410,7 +408,7 @@ Public Class fmain
         ' Only the layered bit is added back, so the transparent bit is dropped and the window
         ' takes clicks again. Layered stays on so that the alpha of 255 below makes it fully
         ' opaque.
-        SetWindowLong(Me.Handle, GWL.ExStyle, _InitialStyle Or &H80000)
+        SetWindowLong(Me.Handle, GWL.ExStyle, _InitialStyle Or WS_EX_LAYERED)
         SetLayeredWindowAttributes(Me.Handle, 0, 255, LWA.Alpha)
         ArrangeMain()
         If wasPlaying = True Then
@@ -470,7 +468,6 @@ Public Class fmain
         If plalst(CurrPlaylist).CurrSong < plalst(CurrPlaylist).songs.Count - 1 Then
             plalst(CurrPlaylist).CurrSong += 1
             play(plalst(CurrPlaylist).songs(plalst(CurrPlaylist).CurrSong))
-            Dim indx As Integer = InStrRev(plalst(CurrPlaylist).songs(plalst(CurrPlaylist).CurrSong), "\")
             plalst(CurrPlaylist).l.SelectedIndex = plalst(CurrPlaylist).CurrSong
         End If
 
