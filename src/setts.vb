@@ -150,30 +150,30 @@ Public Class setts
         If themebox.Checked = True Then
             Try
                 TabControl1.Enabled = True
-                Dim bbl As Integer
-                Dim bbg As Integer
-                Dim bgr As Integer
-                Dim bbr As Integer
-                Dim bgg As Integer
-                Dim bgb As Integer
-                bgr = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tmr")
-                bgg = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tmg")
-                bgb = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tmb")
-                bbr = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tbr")
-                bbg = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tbg")
-                bbl = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tbb")
-                fmain.la.BackColor = ColorTranslator.FromOle(RGB(bbr, bbg, bbl))
+                Dim barB As Integer
+                Dim barG As Integer
+                Dim mainR As Integer
+                Dim barR As Integer
+                Dim mainG As Integer
+                Dim mainB As Integer
+                mainR = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tmr")
+                mainG = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tmg")
+                mainB = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tmb")
+                barR = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tbr")
+                barG = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tbg")
+                barB = My.Computer.Registry.CurrentUser.OpenSubKey("Software\TheAwsmPlayer\Settings").GetValue("tbb")
+                fmain.la.BackColor = ColorTranslator.FromOle(RGB(barR, barG, barB))
                 fmain.m.BackColor = fmain.la.BackColor
                 fmain.m.Items.Item(3).BackColor = fmain.la.BackColor
-                fmain.BackColor = ColorTranslator.FromOle(RGB(bgr, bgg, bgb))
+                fmain.BackColor = ColorTranslator.FromOle(RGB(mainR, mainG, mainB))
                 fmain.trkPos.BackColor = fmain.BackColor
                 fmain.trkVol.BackColor = fmain.BackColor
-                tmr.Value = bgr
-                tmg.Value = bgg
-                tmb.Value = bgb
-                tbr.Value = bbr
-                tbg.Value = bbg
-                tbb.Value = bbl
+                tmr.Value = mainR
+                tmg.Value = mainG
+                tmb.Value = mainB
+                tbr.Value = barR
+                tbg.Value = barG
+                tbb.Value = barB
             Catch
 
             End Try
@@ -225,72 +225,72 @@ Public Class setts
         If sav.ShowDialog() <> Windows.Forms.DialogResult.OK Then
 
         Else
-            Dim dr As String = sav.FileName
-            Dim strn1 As String
-            Dim instrn As Integer
-            Dim bbbr As String
-            strn1 = StrReverse(dr)
-            instrn = InStr(strn1, IO.Path.DirectorySeparatorChar, CompareMethod.Text)
+            Dim path As String = sav.FileName
+            Dim reversed As String
+            Dim cut As Integer
+            Dim folder As String
+            reversed = StrReverse(path)
+            cut = InStr(reversed, IO.Path.DirectorySeparatorChar, CompareMethod.Text)
             ' Reversing the path finds the last directory separator (the backslash on Windows). For
             ' "C:\t\a.TapTheme" (15 characters) it is 11th in the reversed text, so the first 4
             ' characters, "C:\t", are the folder.
-            bbbr = Mid(dr, 1, strn1.Length - instrn)
-            My.Computer.FileSystem.CreateDirectory(bbbr)
-            Dim bbr As String = ""
-            Dim bbg As String = ""
-            Dim bbl As String = ""
-            Dim bgr As String = ""
-            Dim bgg As String = ""
-            Dim bgl As String = ""
+            folder = Mid(path, 1, reversed.Length - cut)
+            My.Computer.FileSystem.CreateDirectory(folder)
+            Dim mainR As String = ""
+            Dim mainG As String = ""
+            Dim mainB As String = ""
+            Dim barR As String = ""
+            Dim barG As String = ""
+            Dim barB As String = ""
             ' Zero-pad each channel to three digits. The trackbars allow 1 to 255, so one to three
             ' digits covers every case.
             If tmr.Value.ToString.Length = 1 Then
-                bbr = "00" & tmr.Value.ToString
+                mainR = "00" & tmr.Value.ToString
             ElseIf tmr.Value.ToString.Length = 2 Then
-                bbr = "0" & tmr.Value.ToString
+                mainR = "0" & tmr.Value.ToString
             ElseIf tmr.Value.ToString.Length = 3 Then
-                bbr = tmr.Value.ToString
+                mainR = tmr.Value.ToString
             End If
             If tmg.Value.ToString.Length = 1 Then
-                bbg = "00" & tmg.Value.ToString
+                mainG = "00" & tmg.Value.ToString
             ElseIf tmg.Value.ToString.Length = 2 Then
-                bbg = "0" & tmg.Value.ToString
+                mainG = "0" & tmg.Value.ToString
             ElseIf tmg.Value.ToString.Length = 3 Then
-                bbg = tmg.Value.ToString
+                mainG = tmg.Value.ToString
             End If
             If tmb.Value.ToString.Length = 1 Then
-                bbl = "00" & tmb.Value.ToString
+                mainB = "00" & tmb.Value.ToString
             ElseIf tmb.Value.ToString.Length = 2 Then
-                bbl = "0" & tmb.Value.ToString
+                mainB = "0" & tmb.Value.ToString
             ElseIf tmb.Value.ToString.Length = 3 Then
-                bbl = tmb.Value.ToString
+                mainB = tmb.Value.ToString
             End If
             If tbr.Value.ToString.Length = 1 Then
-                bgr = "00" & tbr.Value.ToString
+                barR = "00" & tbr.Value.ToString
             ElseIf tbr.Value.ToString.Length = 2 Then
-                bgr = "0" & tbr.Value.ToString
+                barR = "0" & tbr.Value.ToString
             ElseIf tbr.Value.ToString.Length = 3 Then
-                bgr = tbr.Value.ToString
+                barR = tbr.Value.ToString
             End If
             If tbg.Value.ToString.Length = 1 Then
-                bgg = "00" & tbg.Value.ToString
+                barG = "00" & tbg.Value.ToString
             ElseIf tbg.Value.ToString.Length = 2 Then
-                bgg = "0" & tbg.Value.ToString
+                barG = "0" & tbg.Value.ToString
             ElseIf tbg.Value.ToString.Length = 3 Then
-                bgg = tbg.Value.ToString
+                barG = tbg.Value.ToString
             End If
             If tbb.Value.ToString.Length = 1 Then
-                bgl = "00" & tbb.Value
+                barB = "00" & tbb.Value
             ElseIf tbb.Value.ToString.Length = 2 Then
-                bgl = "0" & tbb.Value
+                barB = "0" & tbb.Value
             ElseIf tbb.Value.ToString.Length = 3 Then
-                bgl = tbb.Value
+                barB = tbb.Value
             End If
             ' The header is 24 characters. With every channel padded to three digits, the values
             ' sit at columns 25, 29, 33, 37, 41 and 45, which the loader reads by position.
             ' Example: main 112,238,122 and bars 253,245,15 give "TheAwsmPlayer Theme
             ' File112,238,122,253,245,015".
-            My.Computer.FileSystem.WriteAllText(dr, "TheAwsmPlayer Theme File" & bbr & "," & bbg & "," & bbl & "," & bgr & "," & bgg & "," & bgl, False)
+            My.Computer.FileSystem.WriteAllText(path, "TheAwsmPlayer Theme File" & mainR & "," & mainG & "," & mainB & "," & barR & "," & barG & "," & barB, False)
             fmain.NotifyIcon1.BalloonTipText = "Theme Saved"
             fmain.NotifyIcon1.ShowBalloonTip(5000)
         End If
@@ -298,26 +298,26 @@ Public Class setts
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
-        Dim bbr As String = ""
-        Dim bbg As String = ""
-        Dim bbl As String = ""
-        Dim bgr As String = ""
-        Dim bgg As String = ""
-        Dim bgl As String = ""
+        Dim mainR As String = ""
+        Dim mainG As String = ""
+        Dim mainB As String = ""
+        Dim barR As String = ""
+        Dim barG As String = ""
+        Dim barB As String = ""
         frmplst.o.Filter = "TheAwsmPlayer Theme File|*.TapTheme"
         If frmplst.o.ShowDialog() <> Windows.Forms.DialogResult.OK Then
 
         Else
-            Dim dr As String = My.Computer.FileSystem.ReadAllText(frmplst.o.FileName)
+            Dim content As String = My.Computer.FileSystem.ReadAllText(frmplst.o.FileName)
             Try
                 ' Past the end of the text, Mid returns a shorter or empty string rather than
                 ' throwing, so a short file leaves blank fields here.
-                bbr = Mid(dr, 25, 3)
-                bbg = Mid(dr, 29, 3)
-                bbl = Mid(dr, 33, 3)
-                bgr = Mid(dr, 37, 3)
-                bgg = Mid(dr, 41, 3)
-                bgl = Mid(dr, 45, 3)
+                mainR = Mid(content, 25, 3)
+                mainG = Mid(content, 29, 3)
+                mainB = Mid(content, 33, 3)
+                barR = Mid(content, 37, 3)
+                barG = Mid(content, 41, 3)
+                barB = Mid(content, 45, 3)
             Catch ex As Exception
                 fmain.NotifyIcon1.BalloonTipText = "An error occured while opening the file and reading the data"
                 fmain.NotifyIcon1.ShowBalloonTip(5000)
@@ -327,17 +327,17 @@ Public Class setts
                 ' Val of a blank field is 0, below the trackbar minimum of 1, so setting Value
                 ' throws and the catch below reports it before any window colour changes. The
                 ' first three fields are the main window, the last three the bars.
-                tmr.Value = Val(bbr)
-                tmg.Value = Val(bbg)
-                tmb.Value = Val(bbl)
-                tbr.Value = Val(bgr)
-                tbg.Value = Val(bgg)
-                tbb.Value = Val(bgl)
+                tmr.Value = Val(mainR)
+                tmg.Value = Val(mainG)
+                tmb.Value = Val(mainB)
+                tbr.Value = Val(barR)
+                tbg.Value = Val(barG)
+                tbb.Value = Val(barB)
                 ' The string fields convert to Integer implicitly, so "015" becomes 15.
-                fmain.la.BackColor = ColorTranslator.FromOle(RGB(bgr, bgg, bgl))
+                fmain.la.BackColor = ColorTranslator.FromOle(RGB(barR, barG, barB))
                 fmain.m.BackColor = fmain.la.BackColor
                 fmain.m.Items.Item(3).BackColor = fmain.la.BackColor
-                fmain.BackColor = ColorTranslator.FromOle(RGB(bbr, bbg, bbl))
+                fmain.BackColor = ColorTranslator.FromOle(RGB(mainR, mainG, mainB))
                 fmain.trkPos.BackColor = fmain.BackColor
                 fmain.trkVol.BackColor = fmain.BackColor
                 fmain.NotifyIcon1.BalloonTipText = "Theme applied"
