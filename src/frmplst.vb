@@ -14,15 +14,15 @@ Public Class frmplst
 
     Public Sub New()
         InitializeComponent()
-        AddHandler lbl.MouseDown, AddressOf Label1_MouseDown
+        AddHandler lbl.MouseDown, AddressOf lbl_MouseDown
     End Sub
 
-    Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lbl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' The offset from the cursor to the form's top-left corner, which the drag keeps.
         plstmpos = New Point(Me.Left - MousePosition.X, Me.Top - MousePosition.Y)
     End Sub
 
-    Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl.MouseMove
+    Private Sub lbl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl.MouseMove
         'Move the form along with the mouse
 
 
@@ -117,7 +117,7 @@ Public Class frmplst
         o.Title = "Add Songs"
         o.Filter = "All Supported files(mp3,mp2,mp1,ogg,wav,aiff)|*.mp3;*.mp2;*.mp1;*.ogg;*.wav;*.aiff;"
         Dim s As String
-        Dim t1 As Boolean = True
+        Dim isNew As Boolean = True
         While wan
             wan = False
             If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -127,11 +127,11 @@ Public Class frmplst
                     ' Only names ending in "mp3", in any case, are added; other types the filter
                     ' offers are skipped.
                     If Mid(r, 1, 3).ToLower = "3pm" Then
-                        t1 = True
+                        isNew = True
                         For Each j As String In songs
-                            If j = s Then t1 = False
+                            If j = s Then isNew = False
                         Next
-                        If t1 = True Then
+                        If isNew = True Then
                             ReDim Preserve songs(n)
                             songs(n) = s
                             n += 1
