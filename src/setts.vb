@@ -111,38 +111,38 @@ Public Class setts
         ' RGB packs the channels as r + g*256 + b*65536, the OLE order FromOle expects. For
         ' 173,255,47 that is 3145645. Scroll fires only on user moves, so setting Value in code
         ' gives no preview.
-        fmain.BackColor = ColorTranslator.FromOle(RGB(Int(tmr.Value), Int(tmg.Value), Int(tmb.Value)))
+        fmain.BackColor = ColorTranslator.FromOle(RGB(tmr.Value, tmg.Value, tmb.Value))
         fmain.trkPos.BackColor = fmain.BackColor
         fmain.trkVol.BackColor = fmain.BackColor
     End Sub
 
     Private Sub tmg_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmg.Scroll
-        fmain.BackColor = ColorTranslator.FromOle(RGB(Int(tmr.Value), Int(tmg.Value), Int(tmb.Value)))
+        fmain.BackColor = ColorTranslator.FromOle(RGB(tmr.Value, tmg.Value, tmb.Value))
         fmain.trkPos.BackColor = fmain.BackColor
         fmain.trkVol.BackColor = fmain.BackColor
     End Sub
 
     Private Sub tmb_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmb.Scroll
-        fmain.BackColor = ColorTranslator.FromOle(RGB(Int(tmr.Value), Int(tmg.Value), Int(tmb.Value)))
+        fmain.BackColor = ColorTranslator.FromOle(RGB(tmr.Value, tmg.Value, tmb.Value))
         fmain.trkPos.BackColor = fmain.BackColor
         fmain.trkVol.BackColor = fmain.BackColor
     End Sub
 
     Private Sub tbr_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbr.Scroll
-        fmain.la.BackColor = ColorTranslator.FromOle(RGB(Int(tbr.Value), Int(tbg.Value), Int(tbb.Value)))
-        fmain.m.BackColor = ColorTranslator.FromOle(RGB(Int(tbr.Value), Int(tbg.Value), Int(tbb.Value)))
+        fmain.la.BackColor = ColorTranslator.FromOle(RGB(tbr.Value, tbg.Value, tbb.Value))
+        fmain.m.BackColor = ColorTranslator.FromOle(RGB(tbr.Value, tbg.Value, tbb.Value))
         fmain.m.Items.Item(3).BackColor = fmain.m.BackColor
     End Sub
 
     Private Sub tbg_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbg.Scroll
-        fmain.la.BackColor = ColorTranslator.FromOle(RGB(Int(tbr.Value), Int(tbg.Value), Int(tbb.Value)))
-        fmain.m.BackColor = ColorTranslator.FromOle(RGB(Int(tbr.Value), Int(tbg.Value), Int(tbb.Value)))
+        fmain.la.BackColor = ColorTranslator.FromOle(RGB(tbr.Value, tbg.Value, tbb.Value))
+        fmain.m.BackColor = ColorTranslator.FromOle(RGB(tbr.Value, tbg.Value, tbb.Value))
         fmain.m.Items.Item(3).BackColor = fmain.m.BackColor
     End Sub
 
     Private Sub tbb_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbb.Scroll
-        fmain.la.BackColor = ColorTranslator.FromOle(RGB(Int(tbr.Value), Int(tbg.Value), Int(tbb.Value)))
-        fmain.m.BackColor = ColorTranslator.FromOle(RGB(Int(tbr.Value), Int(tbg.Value), Int(tbb.Value)))
+        fmain.la.BackColor = ColorTranslator.FromOle(RGB(tbr.Value, tbg.Value, tbb.Value))
+        fmain.m.BackColor = ColorTranslator.FromOle(RGB(tbr.Value, tbg.Value, tbb.Value))
         fmain.m.Items.Item(3).BackColor = fmain.m.BackColor
     End Sub
 
